@@ -41,7 +41,7 @@ Partial Class UnitConverterForm
         Me.ToolStripMenuItemCopyOne = New System.Windows.Forms.ToolStripMenuItem
         Me.NumericUpDownNumber = New System.Windows.Forms.NumericUpDown
         Me.SplitContainerBody = New System.Windows.Forms.SplitContainer
-        Me.NumericTextBoxNumber = New Elrator.UnitConverter.NumericTextBox
+        Me.NumericTextBoxNumber = New Elrator.UnitConverter.Forms.NumericTextBox
         CType(Me.TrackBarOpacity, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SplitContainer1.Panel1.SuspendLayout()
         Me.SplitContainer1.Panel2.SuspendLayout()

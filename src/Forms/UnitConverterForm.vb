@@ -56,6 +56,9 @@ Public Class UnitConverterForm
         Dim p_sPath As String
         Dim sDefaultPath As String
         Try
+            ' A satellite resource assembly (such as "System.Windows.Forms.resources") is no library
+            ' file: it is left to the runtime.
+            If e.Name.Split(","c)(0).EndsWith(".resources") Then Return Nothing
             sDefaultPath = HaestadAssembliesPath
             ' The display name is cut at the first comma to get the simple name, so
             ' "Haestad.Support, Version=..., Culture=neutral" probes for "Haestad.Support.dll" in
@@ -422,7 +425,14 @@ Public Class UnitConverterForm
     End Sub
 
     Private Sub LabelQuestionMark_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelQuestionMark.Click
-        System.Diagnostics.Process.Start("http://blog.example/archive/powerful-unit-converter.aspx")
+        Dim url As String = "http://blog.example/archive/powerful-unit-converter.aspx"
+        ' Mono does not hand a web address to the browser by itself, so on Unix the desktop's
+        ' opener takes it.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", url)
+        Else
+            System.Diagnostics.Process.Start(url)
+        End If
     End Sub
 
 #End Region
