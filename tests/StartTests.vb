@@ -86,8 +86,9 @@ Public Class StartTests
         ' Rounding to more than 15 digits fails in the table.
         run.Run(Sub(form) ProgramRun.Named(Of NumericUpDown)(form, "NumericUpDownNumberOne").Value = 16)
         Assert.Contains(": Exception occured: ", run.Dialogs.Single())
-        Dim log As String = File.ReadAllText(CStr(ProgramRun.GetField(ProgramRun.ErrorHandlerType, "logFilePath")))
-        Assert.Matches("NUC_\d{8}_\d{4}\.log$", CStr(ProgramRun.GetField(ProgramRun.ErrorHandlerType, "logFilePath")))
+        Dim logFile As String = CStr(ProgramRun.GetField(ProgramRun.ErrorHandlerType, "logFilePath"))
+        Assert.Matches("NUC_\d{8}_\d{4}\.log$", logFile)
+        Dim log As String = File.ReadAllText(logFile)
         Assert.Contains("Exception occured", log)
         Assert.Contains("Settings file got Saved and Closed.", log)
     End Sub
