@@ -102,10 +102,12 @@ Module ErrorHandler
     ''' Call this at shutdown so buffered entries are written to the file.
     ''' </summary>
     Public Sub CloseLogger()
-        If logWriter IsNot Nothing Then
+        ' The field, not logWriter: a call before any entry must not create the file.
+        If m_streamWriter IsNot Nothing Then
             logWriter.Flush()
             logWriter.Close()
             logWriter.Dispose()
+            m_streamWriter = Nothing
         End If
     End Sub
 

@@ -24,21 +24,22 @@ Public Class UnitConverterSettings
 
     Public Sub Save()
         ' An existing settings file is overwritten, not appended to.
-        Dim w As New StreamWriter(SettingsFilePath)
-        Dim s As New XmlSerializer(Me.GetType())
-        s.Serialize(w, Me)
-        w.Close()
+        Using w As New StreamWriter(SettingsFilePath)
+            Dim s As New XmlSerializer(Me.GetType())
+            s.Serialize(w, Me)
+        End Using
         ErrorHandler.Log("Settings file got Saved and Closed. Location '", SettingsFilePath, "'.")
     End Sub
 
     Public Shared Function Load() As UnitConverterSettings
         ' Callers get Nothing on first run and must fall back to defaults.
         If Not File.Exists(SettingsFilePath) Then Return Nothing
-        Dim r As New StreamReader(SettingsFilePath)
-        Dim s As New XmlSerializer(GetType(UnitConverterSettings))
-        ' A malformed file makes Deserialize throw rather than return partial settings.
-        Dim setting As UnitConverterSettings = CType(s.Deserialize(r), UnitConverterSettings)
-        r.Close()
+        Dim setting As UnitConverterSettings
+        Using r As New StreamReader(SettingsFilePath)
+            Dim s As New XmlSerializer(GetType(UnitConverterSettings))
+            ' A malformed file makes Deserialize throw rather than return partial settings.
+            setting = CType(s.Deserialize(r), UnitConverterSettings)
+        End Using
         ErrorHandler.Log("Settings file got loaded. From '", SettingsFilePath, "'.")
         Return setting
     End Function

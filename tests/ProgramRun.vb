@@ -47,9 +47,6 @@ Friend Class ProgramRun
         ' Sub Main runs once per process; these are what it leaves behind for the next start.
         SetField(GetType(UnitConverterForm), "m_unitConversionSettings", Nothing)
         SetField(GetType(UnitConverterForm), "m_HaestadAssembliesPath", Nothing)
-        Dim logWriter As IDisposable = CType(GetField(ErrorHandlerType, "m_streamWriter"), IDisposable)
-        If logWriter IsNot Nothing Then logWriter.Dispose()
-        SetField(ErrorHandlerType, "m_streamWriter", Nothing)
         Dim thread As New Thread(AddressOf RunMain)
         thread.IsBackground = True
         thread.SetApartmentState(ApartmentState.STA)
@@ -67,6 +64,8 @@ Friend Class ProgramRun
         start.UseShellExecute = False
         start.RedirectStandardOutput = True
         start.EnvironmentVariables("XDG_DATA_HOME") = SettingsFolder
+        ' Its log, too, goes to that folder.
+        start.EnvironmentVariables("TMPDIR") = SettingsFolder
         If language IsNot Nothing Then start.EnvironmentVariables("LANG") = language
         Using child As Process = Process.Start(start)
             If Not child.WaitForExit(60000) Then

@@ -29,6 +29,7 @@ Public Class StartTests
         run.Run()
         Assert.False(run.WindowShown)
         Assert.Equal("Exiting the program: Without the 'Haestad.Domain.dll' this program cannot run. It will now exit.", run.Dialogs.Last())
+        Assert.Contains("Assemblies file path could not be located by any way", File.ReadAllText(CStr(ProgramRun.GetField(ProgramRun.ErrorHandlerType, "logFilePath"))))
     End Sub
 
     <Fact>
@@ -43,9 +44,11 @@ Public Class StartTests
     <Fact>
     Public Sub LibraryFileMissingFromTheFolderStopsTheProgram()
         Dim emptyFolder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "uc-empty-" & Guid.NewGuid().ToString("N"))).FullName
-        Dim output As String = New ProgramRun().WithLibrary(emptyFolder).RunInChild()
+        Dim run As ProgramRun = New ProgramRun().WithLibrary(emptyFolder)
+        Dim output As String = run.RunInChild()
         Assert.Contains(": FYI: File not found: " & Path.Combine(emptyFolder, "Haestad.Support.dll") & " Program will now stop!", output)
         Assert.DoesNotContain("Window:", output)
+        Assert.Contains("File not found: " & Environment.NewLine & Path.Combine(emptyFolder, "Haestad.Support.dll"), File.ReadAllText(Directory.GetFiles(run.SettingsFolder, "NUC_*.log").Single()))
     End Sub
 
     <Fact>

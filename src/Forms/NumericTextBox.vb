@@ -41,8 +41,8 @@ Public Class NumericTextBox
     Public ReadOnly Property IntValue() As Integer
         Get
             ' This throws on empty text, on a fractional value, or on a value outside Integer
-            ' range.
-            Return Integer.Parse(Me.Text)
+            ' range; group separators, which the key filter lets in, are accepted.
+            Return Integer.Parse(Me.Text, NumberStyles.Integer Or NumberStyles.AllowThousands)
         End Get
     End Property
 

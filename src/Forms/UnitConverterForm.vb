@@ -37,6 +37,7 @@ Public Class UnitConverterForm
         ' the user declined, and the program exits.
         If GetHaestadAssembliesPath() = Nothing Then
             MessageBox.Show("Without the 'Haestad.Domain.dll' this program cannot run. It will now exit.", "Exiting the program", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ErrorHandler.CloseLogger()
             Exit Sub
         Else
             ' The handler is registered before the form is constructed, because the form's members
@@ -56,9 +57,10 @@ Public Class UnitConverterForm
         Dim p_sPath As String
         Dim sDefaultPath As String
         Try
-            ' A satellite resource assembly (such as "System.Windows.Forms.resources") is no library
-            ' file: it is left to the runtime.
-            If e.Name.Split(","c)(0).EndsWith(".resources") Then Return Nothing
+            ' A satellite resource assembly (such as "System.Windows.Forms.resources") or a
+            ' serializer helper ("*.XmlSerializers") is optional and no library file: it is left to
+            ' the runtime.
+            If e.Name.Split(","c)(0).EndsWith(".resources") OrElse e.Name.Split(","c)(0).EndsWith(".XmlSerializers") Then Return Nothing
             sDefaultPath = HaestadAssembliesPath
             ' The display name is cut at the first comma to get the simple name, so
             ' "Haestad.Support, Version=..., Culture=neutral" probes for "Haestad.Support.dll" in
@@ -72,6 +74,7 @@ Public Class UnitConverterForm
                 ' log line and the Nothing return below.
                 ErrorHandler.ShowWarningMessage("File not found: " & Environment.NewLine & p_sPath _
                   & Environment.NewLine & "Program will now stop!", True, True)
+                ErrorHandler.CloseLogger()
                 End
             End If
         Catch ex As Exception
@@ -182,9 +185,9 @@ Public Class UnitConverterForm
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
 
         ' These are the same values OnLoad restores; the logger closes only after Save, so save
-        ' errors can still be logged.
-        UnitConverterSettings.Size = Me.Size
-        UnitConverterSettings.Location = Me.Location
+        ' errors can still be logged. A minimized window keeps its normal bounds in RestoreBounds.
+        UnitConverterSettings.Size = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Size, Me.Size)
+        UnitConverterSettings.Location = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds.Location, Me.Location)
         UnitConverterSettings.DecimalDigitsOfUnit = Me.NumericUpDownNumberOne.Value
         UnitConverterSettings.DecimalDigitsOfValue = Me.NumericUpDownNumber.Value
         UnitConverterSettings.FormTransparency = Me.TrackBarOpacity.Value
@@ -280,9 +283,11 @@ Public Class UnitConverterForm
                 item.SubItems.Add(CStr(convertedValue))
                 Me.ListViewToUnit.Items.Add(item)
             Next keyValuePair
-            Me.ListViewToUnit.EndUpdate()
         Catch ex As Exception
             ErrorHandler.ShowExceptionMessage("", ex, True, True)
+        Finally
+            ' A failed row must not leave the table frozen.
+            Me.ListViewToUnit.EndUpdate()
         End Try
     End Sub
 #End Region
@@ -402,9 +407,10 @@ Public Class UnitConverterForm
         End If
     End Sub
 
-    Private Sub ContextMenuStrip_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ContextMenuStripRC.MouseUp
+    Private Sub ContextMenuStrip_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewToUnit.MouseUp
+        ' The right click that opens the menu selects the row under it, in the list's coordinates.
         Dim lvi As ListViewItem = Me.ListViewToUnit.HitTest(e.Location).Item
-        If lvi IsNot Nothing Then
+        If lvi IsNot Nothing AndAlso e.Button = MouseButtons.Right Then
             lvi.Selected = True
         End If
     End Sub
