@@ -352,15 +352,15 @@ Public Class UnitConverterForm
 
 #Region "Control Events"
 
-    Private Sub TrackBar1_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarOpacity.Scroll
+    Private Sub TrackBarOpacity_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarOpacity.Scroll
         Me.Opacity = 1 - TrackBarOpacity.Value / 100
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub UnitConverterForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadDimensionsToListBox()
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxDimensions.SelectedIndexChanged
+    Private Sub ListBoxDimensions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxDimensions.SelectedIndexChanged
         ' The item's Tag carries the dimension's enum value, not its list position.
         selectedDimIndex = CInt(CType(CType(sender, ListBox).SelectedItem, CustomItem).Tag)
         LoadUnitsToFromListView()
@@ -407,7 +407,7 @@ Public Class UnitConverterForm
         End If
     End Sub
 
-    Private Sub ContextMenuStrip_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewToUnit.MouseUp
+    Private Sub ListViewToUnit_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListViewToUnit.MouseUp
         ' The right click that opens the menu selects the row under it, in the list's coordinates.
         Dim lvi As ListViewItem = Me.ListViewToUnit.HitTest(e.Location).Item
         If lvi IsNot Nothing AndAlso e.Button = MouseButtons.Right Then
