@@ -45,7 +45,7 @@ Friend Class ProgramRun
         m_steps = steps
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", SettingsFolder)
         ' Sub Main runs once per process; these are what it leaves behind for the next start.
-        SetField(GetType(UnitConverterForm), "m_unitConversionSettings", Nothing)
+        SetField(GetType(UnitConverterForm), "m_unitConverterSettings", Nothing)
         SetField(GetType(UnitConverterForm), "m_HaestadAssembliesPath", Nothing)
         Dim thread As New Thread(AddressOf RunMain)
         thread.IsBackground = True

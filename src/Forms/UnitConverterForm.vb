@@ -6,10 +6,10 @@ Imports Haestad.Support.Support
 Namespace Forms
 Public Class UnitConverterForm
     'Here the entire program goes.
-    Private selectedDimIndex As Integer
-    Private selectedFromUnitIndex As Integer
+    Private selectedDimensionEnumValue As Integer
+    Private selectedFromUnitEnumValue As Integer
     Private selectedListViewFromUnitItem As ListViewItem
-    Private Shared m_unitConversionSettings As UnitConverterSettings
+    Private Shared m_unitConverterSettings As UnitConverterSettings
 
     Public Function GetEmbededResource(ByVal p_sResourceName As String) As Byte()
         Dim assembly As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
@@ -244,7 +244,7 @@ Public Class UnitConverterForm
     Private Sub LoadUnitsToFromListView()
         Try
             Me.ListViewFromUnit.Items.Clear()
-            For Each keyValuePair As Object In GetUnits(Dimension.FromEnum(selectedDimIndex))
+            For Each keyValuePair As Object In GetUnits(Dimension.FromEnum(selectedDimensionEnumValue))
                 Dim item As ListViewItem = New ListViewItem(CStr(keyValuePair.Value))
                 item.Tag = CInt(keyValuePair.Key)
                 Me.ListViewFromUnit.Items.Add(item)
@@ -263,13 +263,13 @@ Public Class UnitConverterForm
             Dim conversionFactor As Double
             Dim convertedValue As Double
             Dim sourceDimension As Dimension
-            sourceDimension = Dimension.FromEnum(selectedDimIndex)
-            soureUnit = Unit.FromDimensionEnum(sourceDimension, selectedFromUnitIndex)
+            sourceDimension = Dimension.FromEnum(selectedDimensionEnumValue)
+            soureUnit = Unit.FromDimensionEnum(sourceDimension, selectedFromUnitEnumValue)
             Dim unitDigits As Integer = Me.NumericUpDownNumberOne.Value
             Dim valueDigits As Integer = Me.NumericUpDownNumber.Value
             Me.ListViewToUnit.Items.Clear()
             Me.ListViewToUnit.BeginUpdate()
-            Dim units As ArrayList = GetUnits(Dimension.FromEnum(selectedDimIndex))
+            Dim units As ArrayList = GetUnits(Dimension.FromEnum(selectedDimensionEnumValue))
             For Each keyValuePair As KeyValuePair(Of Integer, String) In units
                 targetUnit = Unit.FromDimensionEnum(sourceDimension, keyValuePair.Key)
                 ' Only the displayed factor is rounded, for example 0.3048 at 3 digits shows
@@ -294,12 +294,12 @@ Public Class UnitConverterForm
 
     Private Function GetUnits(ByVal dimension As Dimension) As ArrayList
         Try
-            Dim IList As IList
-            IList = dimension.AvailableUnitsSorted
-            Dim unitArray As ArrayList = New ArrayList(IList.Count)
+            Dim unitList As IList
+            unitList = dimension.AvailableUnitsSorted
+            Dim unitArray As ArrayList = New ArrayList(unitList.Count)
 
-            For index As Integer = 0 To IList.Count - 1
-                Dim unit As Unit = DirectCast(IList(index), Haestad.Support.Units.Unit)
+            For index As Integer = 0 To unitList.Count - 1
+                Dim unit As Unit = DirectCast(unitList(index), Haestad.Support.Units.Unit)
                 unitArray.Add(New KeyValuePair(Of Integer, String)(unit.EnumValue, unit.Label))
             Next index
             Return unitArray
@@ -329,13 +329,13 @@ Public Class UnitConverterForm
         Get
             ' Settings load lazily once; if loading yields Nothing, fresh defaults are used and
             ' are written on the next Save.
-            If m_unitConversionSettings Is Nothing Then
-                m_unitConversionSettings = Elrator.UnitConverter.UnitConverterSettings.Load()
+            If m_unitConverterSettings Is Nothing Then
+                m_unitConverterSettings = Elrator.UnitConverter.UnitConverterSettings.Load()
             End If
-            If m_unitConversionSettings Is Nothing Then
-                m_unitConversionSettings = New UnitConverterSettings()
+            If m_unitConverterSettings Is Nothing Then
+                m_unitConverterSettings = New UnitConverterSettings()
             End If
-            Return m_unitConversionSettings
+            Return m_unitConverterSettings
         End Get
     End Property
 
@@ -362,7 +362,7 @@ Public Class UnitConverterForm
 
     Private Sub ListBoxDimensions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBoxDimensions.SelectedIndexChanged
         ' The item's Tag carries the dimension's enum value, not its list position.
-        selectedDimIndex = CInt(CType(CType(sender, ListBox).SelectedItem, CustomItem).Tag)
+        selectedDimensionEnumValue = CInt(CType(CType(sender, ListBox).SelectedItem, CustomItem).Tag)
         LoadUnitsToFromListView()
     End Sub
 
@@ -374,7 +374,7 @@ Public Class UnitConverterForm
         If selectedItems.Count = 0 Then
             Return
         End If
-        selectedFromUnitIndex = CInt(selectedItems(0).Tag)
+        selectedFromUnitEnumValue = CInt(selectedItems(0).Tag)
         If Not selectedListViewFromUnitItem Is Nothing Then
             ' Assigning Nothing gives Color.Empty, which returns the old row to the default
             ' background.
