@@ -54,7 +54,7 @@ Public Class UnitConverterForm
     End Sub
 
     Private Shared Function CurrentDomain_AssemblyResolve(ByVal sender As Object, ByVal e As System.ResolveEventArgs) As System.Reflection.Assembly
-        Dim p_sPath As String
+        Dim sPath As String
         Dim sDefaultPath As String
         Try
             ' A satellite resource assembly (such as "System.Windows.Forms.resources") or a
@@ -65,14 +65,14 @@ Public Class UnitConverterForm
             ' The display name is cut at the first comma to get the simple name, so
             ' "Haestad.Support, Version=..., Culture=neutral" probes for "Haestad.Support.dll" in
             ' the configured folder.
-            p_sPath = Path.Combine(sDefaultPath, ((e.Name.Split(","c))(0) + ".dll"))
-            If File.Exists(p_sPath) Then
-                ErrorHandler.Log("Assembly Resolved by passing '", p_sPath, "'.")
-                Return System.Reflection.Assembly.LoadFrom(p_sPath, Nothing)
+            sPath = Path.Combine(sDefaultPath, ((e.Name.Split(","c))(0) + ".dll"))
+            If File.Exists(sPath) Then
+                ErrorHandler.Log("Assembly Resolved by passing '", sPath, "'.")
+                Return System.Reflection.Assembly.LoadFrom(sPath, Nothing)
             Else
                 ' A missing file ends the process here with End, so only an exception reaches the
                 ' log line and the Nothing return below.
-                ErrorHandler.ShowWarningMessage("File not found: " & Environment.NewLine & p_sPath _
+                ErrorHandler.ShowWarningMessage("File not found: " & Environment.NewLine & sPath _
                   & Environment.NewLine & "Program will now stop!", True, True)
                 ErrorHandler.CloseLogger()
                 End
@@ -87,7 +87,7 @@ Public Class UnitConverterForm
 
     Private Shared Function GetHaestadAssembliesPath() As String
         Dim regKey As Microsoft.Win32.RegistryKey
-        Dim proccessorArchitecture As String
+        Dim processorArchitecture As String
         Dim regLocation As String
         Dim sPath As String
         Elrator.UnitConverter.UnitConverterSettings.Load()
@@ -100,8 +100,8 @@ Public Class UnitConverterForm
         Try
             ' The Machine-level variable describes the OS rather than this process, so 64-bit
             ' Windows is always sent to the Wow6432Node view.
-            proccessorArchitecture = Environment.GetEnvironmentVariable("PROCESSOR_ARCHITECTURE", EnvironmentVariableTarget.Machine)
-            If proccessorArchitecture.ToUpper() = "AMD64" Then
+            processorArchitecture = Environment.GetEnvironmentVariable("PROCESSOR_ARCHITECTURE", EnvironmentVariableTarget.Machine)
+            If processorArchitecture.ToUpper() = "AMD64" Then
                 regLocation = "SOFTWARE\Wow6432Node\Elrator\Unit Converter"
             Else
                 regLocation = "SOFTWARE\Elrator\Unit Converter"
@@ -258,13 +258,13 @@ Public Class UnitConverterForm
     End Sub
     Private Sub LoadUnitsToToListView()
         Try
-            Dim soureUnit As Unit
+            Dim sourceUnit As Unit
             Dim targetUnit As Unit
             Dim conversionFactor As Double
             Dim convertedValue As Double
             Dim sourceDimension As Dimension
             sourceDimension = Dimension.FromEnum(selectedDimensionEnumValue)
-            soureUnit = Unit.FromDimensionEnum(sourceDimension, selectedFromUnitEnumValue)
+            sourceUnit = Unit.FromDimensionEnum(sourceDimension, selectedFromUnitEnumValue)
             Dim unitDigits As Integer = Me.NumericUpDownNumberOne.Value
             Dim valueDigits As Integer = Me.NumericUpDownNumber.Value
             Me.ListViewToUnit.Items.Clear()
@@ -274,10 +274,10 @@ Public Class UnitConverterForm
                 targetUnit = Unit.FromDimensionEnum(sourceDimension, keyValuePair.Key)
                 ' Only the displayed factor is rounded, for example 0.3048 at 3 digits shows
                 ' 0.305.
-                conversionFactor = Math.Round(soureUnit.ConversionFactor(targetUnit), unitDigits)
+                conversionFactor = Math.Round(sourceUnit.ConversionFactor(targetUnit), unitDigits)
                 ' The value comes from an unrounded conversion, so the factor's digit setting
                 ' never changes it.
-                convertedValue = Math.Round(targetUnit.ConvertFrom(Convert.ToDouble(Me.NumericTextBoxNumber.DecimalValue), soureUnit), valueDigits)
+                convertedValue = Math.Round(targetUnit.ConvertFrom(Convert.ToDouble(Me.NumericTextBoxNumber.DecimalValue), sourceUnit), valueDigits)
                 Dim item As ListViewItem = New ListViewItem(CStr(conversionFactor))
                 item.SubItems.Add(keyValuePair.Value)
                 item.SubItems.Add(CStr(convertedValue))
@@ -311,7 +311,7 @@ Public Class UnitConverterForm
     End Function
 
 #Region "HotKeys"
-    Private Sub ActivateHotKyes(ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ActivateHotKeys(ByVal e As System.Windows.Forms.KeyEventArgs)
         'Check if control is pressed
         If Control.ModifierKeys = Keys.Control Then
             ' Control must be the only modifier, so Ctrl+Shift+N is ignored; KeyPreview lets the
@@ -444,7 +444,7 @@ Public Class UnitConverterForm
 #End Region
 
     Private Sub UnitConverterForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ActivateHotKyes(e)
+        ActivateHotKeys(e)
     End Sub
 End Class
 End Namespace
