@@ -418,9 +418,9 @@ Public Class UnitConverterForm
     Private Sub ToolStripMenuItemCopyValue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemCopyValue.Click
         If Me.ListViewToUnit.SelectedItems.Count = 0 Then Exit Sub
         Dim selectedItem As ListViewItem = Me.ListViewToUnit.SelectedItems(0)
-        ' Sub-item 2 is the Value column by data index, so reordering columns on screen does not
-        ' change what is copied.
-        System.Windows.Forms.Clipboard.SetDataObject(selectedItem.SubItems(2).Text)
+        ' The Value column's index is its place in the data, so reordering columns on screen does
+        ' not change what is copied.
+        System.Windows.Forms.Clipboard.SetDataObject(selectedItem.SubItems(ColumnHeaderValue.Index).Text)
     End Sub
 
     Private Sub ToolStripMenuItemCopyOne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemCopyOne.Click
